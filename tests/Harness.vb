@@ -7,9 +7,12 @@ Module Harness
 	Public ReadOnly Captions As New List(Of String)
 	Public Printed As String
 	
-	' Writes nefuda.ini and a new database from stubs/nefuda.sql holding the items
-	' (barcode, name, price, stock).
+	' Closes the forms of earlier tests; writes nefuda.ini and a new database from stubs/nefuda.sql
+	' holding the items (barcode, name, price, stock).
 	Public Sub Make_Setup(ByVal ParamArray Par_Items()() As Object)
+		For Each Wk_Old As Form In Application.OpenForms.OfType(Of Project1.Form_Main1)().ToList()
+			Wk_Old.Close()
+		Next
 		IO.File.WriteAllText(IO.Path.Combine(Dir, "nefuda.ini"), "[init]" & vbCrLf & "mdb = " & Db & vbCrLf & "TAPE=12mm" & vbCrLf)
 		IO.File.Delete(Db)
 		Query(IO.File.ReadAllText(IO.Path.Combine(Dir, "nefuda.sql")))

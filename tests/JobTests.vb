@@ -12,10 +12,14 @@ Public Class JobTests
 		Dim Wk_App As New Project1.My.MyApplication
 		Dim Wk_Form As Form_Main1 = Nothing
 		Dim Wk_Seen As String = ""
-		Dim Wk_Timer As New Timer With {.Interval = 500, .Enabled = True}
+		Dim Wk_Ticks As Integer = 0
+		Dim Wk_Timer As New Timer With {.Interval = 100, .Enabled = True}
+		' Waits up to 3 seconds for the window and its first activation.
 		AddHandler Wk_Timer.Tick, Sub()
+			Wk_Ticks += 1
+			Wk_Form = Application.OpenForms.OfType(Of Form_Main1)().SingleOrDefault()
+			If Wk_Form Is Nothing OrElse (Wk_Form.Txt_CDBar.Text <> "" And Wk_Ticks < 30) Then Exit Sub
 			Wk_Timer.Stop()
-			Wk_Form = Application.OpenForms.OfType(Of Form_Main1)().Single()
 			Wk_Seen = Join({Wk_Form.Text, Wk_Form.Txt_CDBar.Text, Wk_Form.Txt_NBNum.Text, Wk_Form.Cmb_CDTape.Text, Wk_Form.Lbl_LbBar.Text, Wk_Form.Lbl_NMPrt.Text}, "|")
 			Wk_Form.Close()
 		End Sub
@@ -72,7 +76,7 @@ Public Class JobTests
 	End Sub
 	
 	<Fact> Public Sub J07_Input_Checks()
-		Dim Wk_Form As Form_Main1 = Open_Form(Pen)
+		Dim Wk_Form As Form_Main1 = Open_Form(Pen, Note)
 		Dim Wk_Cases(,) As String = {{"False", "", "1", "未入力エラー"}, {"False", "999999", "1", "エラー"}, {"True", "", "1", "未入力エラー"}, {"True", "0", "1", "未入力エラー"}, {"True", "12a", "1", "数値チェックエラー"}, {"False", "4901234567890", "x", "数値チェックエラー"}, {"True", "500", "0", "数値チェックエラー"}}
 		For i As Integer = 0 To Wk_Cases.GetUpperBound(0)
 			Exec_Print(Wk_Form, CBool(Wk_Cases(i, 0)), Wk_Cases(i, 1), Wk_Cases(i, 2))
@@ -85,7 +89,7 @@ Public Class JobTests
 	End Sub
 	
 	<Fact> Public Sub J08_Failures_Print_Nothing()
-		Dim Wk_Form As Form_Main1 = Open_Form(Pen)
+		Dim Wk_Form As Form_Main1 = Open_Form(Pen, Note)
 		Dim Wk_Template As String = IO.Path.Combine(Dir, "9mm1.xls")
 		IO.File.Move(Wk_Template, Wk_Template & ".bak")
 		Try
@@ -104,7 +108,7 @@ Public Class JobTests
 	End Sub
 	
 	<Fact> Public Sub J09_Cancel_Prints_Nothing()
-		Dim Wk_Form As Form_Main1 = Open_Form(Pen)
+		Dim Wk_Form As Form_Main1 = Open_Form(Pen, Note)
 		Exec_Print(Wk_Form, False, "4901234567890", "2", Cancel)
 		Assert.Equal({"印刷確認"}, Captions)
 		Assert.Equal("", Printed)

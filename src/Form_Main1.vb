@@ -80,8 +80,11 @@ Friend Class Form_Main1
 				cmd.Parameters.Clear()
 				cmd.Parameters.AddWithValue("@Barcode", Sav_CDBAR)
 				con.Open()
-				cmd.ExecuteNonQuery()
-				con.Close()
+				Try
+					cmd.ExecuteNonQuery()
+				Finally
+					con.Close()
+				End Try
 			End If
 			
 		Else
@@ -111,10 +114,10 @@ Friend Class Form_Main1
 	End Sub
 	
 	''' <summary>
-	''' Activated fires on first show and each time the window regains focus, and every time it
-	''' clears the inputs.
+	''' Shown fires once, on first show, and clears the inputs. A later activation, such as a
+	''' message box closing, keeps them.
 	''' </summary>
-	Private Sub Form_Main1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+	Private Sub Form_Main1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 		
 		Clear_All_Items()
 		

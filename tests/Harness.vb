@@ -32,7 +32,7 @@ Module Harness
 		End Using
 	End Function
 	
-	' Shows the form and waits for its first activation, which clears the boxes.
+	' Shows the form and waits until showing it has cleared the boxes.
 	Public Function Open_Form(ByVal ParamArray Par_Items()() As Object) As Project1.Form_Main1
 		Make_Setup(Par_Items)
 		Dim Wk_Form As New Project1.Form_Main1
@@ -53,8 +53,9 @@ Module Harness
 		GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Par_Control, {New KeyEventArgs(Par_Key)})
 	End Sub
 	
-	' Runs the action while a timer answers each dialog in turn (OK once the answers run out);
-	' keeps the dialogs' captions in Captions and what the Excel stand-in printed in Printed.
+	' Runs the action while a timer answers each dialog in turn (OK once the answers run out) and
+	' activates the form again, as a box closing does on Windows; keeps the dialogs' captions in
+	' Captions and what the Excel stand-in printed in Printed.
 	Public Sub Run(ByVal Par_Action As Action, ByVal ParamArray Par_Answers() As DialogResult)
 		Dim Wk_Answers As New Queue(Of DialogResult)(Par_Answers)
 		Dim Wk_Timer As New Timer With {.Interval = 200}
@@ -65,6 +66,9 @@ Module Harness
 				If Not TypeOf Wk_Box Is Project1.Form_Main1 And Wk_Box.Visible Then
 					Captions.Add(Wk_Box.Text)
 					Wk_Box.DialogResult = If(Wk_Answers.Count > 0, Wk_Answers.Dequeue(), DialogResult.OK)
+					For Each Wk_Main As Form In Application.OpenForms.OfType(Of Project1.Form_Main1)()
+						GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Wk_Main, {EventArgs.Empty})
+					Next
 					Exit For
 				End If
 			Next

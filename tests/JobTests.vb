@@ -7,14 +7,14 @@ Public Class JobTests
 	Private Shared ReadOnly Note() As Object = {"4909876543210", "ノート", 350, DBNull.Value}
 	Private Shared ReadOnly Eraser() As Object = {"7", "消しゴム", 1080, 10}
 	
-	<Fact> Public Sub J01_Start_Reads_Ini_And_Clears_On_Activation()
+	<Fact> Public Sub J01_Start_Reads_Ini_And_Clears_On_Show()
 		Make_Setup(Pen)
 		Dim Wk_App As New Project1.My.MyApplication
 		Dim Wk_Form As Form_Main1 = Nothing
 		Dim Wk_Seen As String = ""
 		Dim Wk_Ticks As Integer = 0
 		Dim Wk_Timer As New Timer With {.Interval = 100, .Enabled = True}
-		' Waits up to 3 seconds for the window and its first activation.
+		' Waits up to 3 seconds for the window to be shown, which clears it.
 		AddHandler Wk_Timer.Tick, Sub()
 			Wk_Ticks += 1
 			Wk_Form = Application.OpenForms.OfType(Of Form_Main1)().SingleOrDefault()

@@ -125,7 +125,6 @@ Friend Class Form_Main1
 	
 	Private Sub Form_Main1_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		Select Case KeyCode
 			Case System.Windows.Forms.Keys.Escape
@@ -375,7 +374,6 @@ L1:
 	
 	Private Sub Txt_CDBar_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Txt_CDBar.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		If KeyCode = System.Windows.Forms.Keys.Enter Then
 			If Chk_CDBar.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -402,7 +400,6 @@ L0:
 	
 	Private Sub Txt_NBNum_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Txt_NBNum.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		If KeyCode = System.Windows.Forms.Keys.Enter Then
 			If Trim(Txt_NBNum.Text) = "" Then Txt_NBNum.Text = "1"

@@ -141,8 +141,6 @@ Friend Class Form_Main1
 		Dim TmpStr_Key As String
 		Dim Buffer As New VB6.FixedLengthString(255)
 		Dim RtnStr As String
-		Dim Ret As Boolean
-		Dim Prt As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
 		
 		' Path & File
 		TmpStr_CDpath = My.Application.Info.DirectoryPath & "\nefuda.ini"
@@ -156,12 +154,12 @@ Friend Class Form_Main1
 		' The API copies the value and a null terminator into the 255-character buffer, and only
 		' the text before the first null is kept. A missing key yields the default "Error" as the
 		' value.
-		Ret = CBool(GetPrivateProfileString(TmpStr_AppName, TmpStr_Key, RtnStr, Buffer.Value, Len(Buffer.Value), TmpStr_CDpath))
+		GetPrivateProfileString(TmpStr_AppName, TmpStr_Key, RtnStr, Buffer.Value, Len(Buffer.Value), TmpStr_CDpath)
 		Sav_INI_MDB = Trim(Strings.Left(Buffer.Value, (InStr(Buffer.Value, vbNullChar) - 1)))
 		
 		TmpStr_Key = "TAPE"
 		Buffer.Value = Space(255)
-		Ret = CBool(GetPrivateProfileString(TmpStr_AppName, TmpStr_Key, RtnStr, Buffer.Value, Len(Buffer.Value), TmpStr_CDpath))
+		GetPrivateProfileString(TmpStr_AppName, TmpStr_Key, RtnStr, Buffer.Value, Len(Buffer.Value), TmpStr_CDpath)
 		Sav_INI_TAPE = Trim(Strings.Left(Buffer.Value, (InStr(Buffer.Value, vbNullChar) - 1)))
 		
 		con.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Sav_INI_MDB

@@ -106,7 +106,7 @@ Friend Class Form_Main1
 			Exit Sub
 		End If
 		
-		Sleep((5000))
+		Sleep(5000)
 		Me.Enabled = True
 		
 		Call Clear_All_Items()
@@ -298,7 +298,6 @@ L1:
 		Dim XlS As Excel.Worksheet
 		Dim RtnPrt As Boolean
 		Dim Cnt As Short
-		Dim i As Object
 		
 		RtnPrt = False
 		
@@ -339,7 +338,7 @@ L1:
 		
 		GoTo L1
 L0: 
-		i = MsgBox("EXCEL印刷処理に失敗しました", MsgBoxStyle.Critical, "実行エラー")
+		MsgBox("EXCEL印刷処理に失敗しました", MsgBoxStyle.Critical, "実行エラー")
 L1: 
 		On Error GoTo 0
 		' Reached after success and after the error message alike, so Excel is asked to quit on
